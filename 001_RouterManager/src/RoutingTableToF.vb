@@ -179,7 +179,7 @@ Public Class RoutingTableToF
             ' Indexes must follow the order of CmbDest.Items in the designer.
             Select Case Me.CmbDest.SelectedIndex
                 Case 0
-                    routingProto = RoutingProtoType.FS
+                    routingProto = RoutingProtoType.FileSystem
                 Case 1
                     routingProto = RoutingProtoType.FTP
                 Case 2
@@ -241,10 +241,10 @@ Public Class RoutingTableToF
             ' Matched against SubItems(1), which holds Proto.ToString(). A value not matched here
             ' opens no dialog.
             Select Case proto
-                Case RoutingProtoType.FS.ToString()
+                Case RoutingProtoType.FileSystem.ToString()
                     Dim Setting As ToFsSetting
                     Setting = CType(item.Tag, ToFsSetting)
-                    RouterSettings = New RouterSettingsToF(RoutingProtoType.FS, CType(Setting, ToCommonSetting))
+                    RouterSettings = New RouterSettingsToF(RoutingProtoType.FileSystem, CType(Setting, ToCommonSetting))
                     result = RouterSettings.ShowDialog()
                     rts = CType(RouterSettings.Tag, ToCommonSetting)
                 Case RoutingProtoType.FTP.ToString()
@@ -418,7 +418,7 @@ Public Class RoutingTableToF
                 If item.Name = rkey Then
                     item.Text = "エラー"
                     item.ImageIndex = 2
-                    RouterLog.Write(RouterLogLevel.Erro, item.SubItems(2).Text + "が異常終了しました。")
+                    RouterLog.Write(RouterLogLevel.Error, item.SubItems(2).Text + "が異常終了しました。")
                     Exit For
                 End If
             Next
@@ -510,7 +510,7 @@ Public Class RoutingTableToF
             setfPath = item.SubItems(5).Text
 
             Select Case proto
-                Case RoutingProtoType.FS.ToString()
+                Case RoutingProtoType.FileSystem.ToString()
                     Dim Setting As ToFsSetting
                     Dim result As Boolean
                     Setting = CType(item.Tag, ToFsSetting)

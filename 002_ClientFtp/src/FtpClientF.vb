@@ -102,7 +102,7 @@ Public Class FtpClientF
             Dim Type As FtpFileType = Item.ImageIndex
 
             'ディレクトリ選択時はリストを表示します
-            If Type = FtpFileType.ftpDir Then
+            If Type = FtpFileType.Directory Then
                 If TxtCurrentDir.Text.Trim() = "/" Then
                     TxtCurrentDir.Text &= Name
                 Else
@@ -142,7 +142,7 @@ Public Class FtpClientF
                 Dim Type As FtpFileType = Item.ImageIndex
 
                 'ディレクトリ選択時はリストを表示します
-                If Type = FtpFileType.ftpDir Then
+                If Type = FtpFileType.Directory Then
                     If TxtCurrentDir.Text.Trim() = "/" Then
                         TxtCurrentDir.Text &= Name
                     Else
@@ -181,7 +181,7 @@ Public Class FtpClientF
                         Name = TxtCurrentDir.Text & "/" & Name
                     End If
 
-                    If Type = FtpFileType.ftpFile Then
+                    If Type = FtpFileType.File Then
                         _FtpObj.DeleteFile(Name)
                     Else
                         _FtpObj.DeleteDirectory(Name)
@@ -345,9 +345,9 @@ Public Class FtpClientF
         For Each rec As NListResponse In lst
             If rec.FileName = LocalDirName Then
                 'ローカルとリモートでファイルとフォルダが相反する時は中断
-                If rec.FileType = FtpFileType.ftpFile Then
+                If rec.FileType = FtpFileType.File Then
                     Return
-                ElseIf rec.FileType = FtpFileType.ftpDir Then
+                ElseIf rec.FileType = FtpFileType.Directory Then
                     IsExists = True
                 End If
             End If
@@ -463,7 +463,7 @@ Public Class FtpClientF
         For Each rec As NListResponse In lst
             Dim LocalName As String = CombineUnder(lpath, rec.FileName)
             Dim RemoteName As String = rpath & "/" & rec.FileName
-            If rec.FileType = FtpFileType.ftpFile Then
+            If rec.FileType = FtpFileType.File Then
                 _FtpObj.DownloadFile(LocalName, RemoteName)
             Else
                 DownloadDir(LocalName, RemoteName)
@@ -496,7 +496,7 @@ Public Class FtpClientF
                     _LoadFrm.SetFileName(RemoteName)
                 End If
 
-                If FileType = FtpFileType.ftpFile Then
+                If FileType = FtpFileType.File Then
                     _FtpObj.DownloadFile(LocalName, RemoteName)
                 Else
                     DownloadDir(LocalName, RemoteName)

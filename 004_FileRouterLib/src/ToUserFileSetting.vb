@@ -9,7 +9,7 @@ Public Class ToUserFileSetting
 
     ''コンストラクタ
     Public Sub New()
-        Me._Proto = RoutingProtoType.USER
+        Me._Proto = RoutingProtoType.USERFILE
     End Sub
 
 #End Region

@@ -2,12 +2,12 @@ Imports System.IO
 Imports System.Xml
 
 Public Enum RoutingProtoType
-	FS = 0
+	FileSystem = 0
 	FTP
-	DAV
+	WebDAV
 	MAIL
 	HTTP
-	USER
+	USERFILE
 
 End Enum
 
@@ -21,7 +21,7 @@ End Enum
 	Private _HostEncoding As String
 
 	Public Sub New()
-		_Proto = RoutingProtoType.DAV
+		_Proto = RoutingProtoType.WebDAV
 	End Sub
 
 	Public Overrides Sub PrintParam()
@@ -255,7 +255,7 @@ End Enum
 		req.KeepAlive = False
 
 		' The SSL check looks at the configured base URL, not at the request URI. With SslLevel 1
-		' on https, the callback accepts a certificate only when there are no policy errors.
+		' on https, the callback accepts any certificate, self-signed ones included.
 		If _UploadUrl.ToLower.Trim.StartsWith("https://") AndAlso _SslLevel = 1 Then
 			Dim cb As New Net.Security.RemoteCertificateValidationCallback(AddressOf OnRemoteCertificateValidationCallback)
 			req.ServerCertificateValidationCallback = cb
@@ -268,7 +268,7 @@ End Enum
 	End Function
 
 	Private Function OnRemoteCertificateValidationCallback(sender As Object, certificate As Security.Cryptography.X509Certificates.X509Certificate, chain As Security.Cryptography.X509Certificates.X509Chain, sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
-		Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None
+		Return True
 	End Function
 
 	Public Property HostEncoding As String

@@ -85,7 +85,7 @@ Public Class WebDavClientF
 
             li.ImageIndex = CType(info.FileType, Integer)
 
-            If info.FileType = WebDavFileType.Ccollection Then
+            If info.FileType = WebDavFileType.Collection Then
                 info.FileName = info.FileName.Substring(0, info.FileName.Length - 1)
             End If
 
@@ -154,7 +154,7 @@ Public Class WebDavClientF
             Dim fname As String = li.Text
             Dim ftype As WebDavFileType = CType(li.ImageIndex, WebDavFileType)
 
-            If ftype = WebDavFileType.Ccollection Then
+            If ftype = WebDavFileType.Collection Then
                 Me.TxtCurrentDir.Text = Me.TxtCurrentDir.Text & fname & "/"
                 ShowFileList()
                 Exit Sub
@@ -204,7 +204,7 @@ Public Class WebDavClientF
                 Dim fname As String = li.Text
                 Dim ftype As WebDavFileType = CType(li.ImageIndex, WebDavFileType)
 
-                If ftype = WebDavFileType.Ccollection Then
+                If ftype = WebDavFileType.Collection Then
                     Me.TxtCurrentDir.Text = Me.TxtCurrentDir.Text & fname & "/"
                     ShowFileList()
                     Exit Sub
@@ -444,7 +444,7 @@ Public Class WebDavClientF
 
         For Each fi As PropInfo In flist
 
-            If fi.FileType = WebDavFileType.Ccollection Then
+            If fi.FileType = WebDavFileType.Collection Then
                 fi.FileName = fi.FileName.Substring(0, fi.FileName.Length - 1)
             End If
 
@@ -455,7 +455,7 @@ Public Class WebDavClientF
                     Exit Sub
                 End If
 
-                If fi.FileType = WebDavFileType.Ccollection Then
+                If fi.FileType = WebDavFileType.Collection Then
                     pexists = True
                 End If
             End If
@@ -605,7 +605,7 @@ Public Class WebDavClientF
 
         For Each info As PropInfo In flist
 
-            If info.FileType = WebDavFileType.Ccollection Then
+            If info.FileType = WebDavFileType.Collection Then
                 info.FileName = info.FileName.Substring(0, info.FileName.Length - 1)
             End If
 

@@ -1,0 +1,39 @@
+Imports System.IO
+
+''' <summary>
+''' ファイルルーターの実行環境（フォルダとプログラムのパス）
+''' </summary>
+Public Class RouterEnviron
+
+    ''' <summary>実行中のプログラムのフォルダ</summary>
+    Public Shared Function GetAppDir() As String
+        Return AppDomain.CurrentDomain.BaseDirectory
+    End Function
+
+    ''' <summary>ルーティング設定ファイル(.trs)のフォルダ</summary>
+    Public Shared Function GetConfRouteToDirPath() As String
+        Return Directory.CreateDirectory(Path.Combine(GetAppDir(), "RouteTo")).FullName
+    End Function
+
+    ''' <summary>ログのフォルダ</summary>
+    Public Shared Function GetLogsDir() As String
+        Return Directory.CreateDirectory(Path.Combine(GetAppDir(), "Logs")).FullName
+    End Function
+
+    Public Shared Function GetWatchRouterPath() As String
+        Return Path.Combine(GetAppDir(), "WatchRouter.exe")
+    End Function
+
+    Public Shared Function GetFtpClientPath() As String
+        Return Path.Combine(GetAppDir(), "ClientFtp.exe")
+    End Function
+
+    Public Shared Function GetWebDavClientPath() As String
+        Return Path.Combine(GetAppDir(), "ClientWebDAV.exe")
+    End Function
+
+    Public Shared Function GetMailClientPath() As String
+        Return Path.Combine(GetAppDir(), "ClientMail.exe")
+    End Function
+
+End Class
