@@ -50,6 +50,14 @@ Public Class ToCommonSetting
     Public Property SyncExecInStopping As Boolean
 
     ''' <summary>
+    ''' バックアップの実行時刻（チェックした曜日の SyncHour:SyncMin）かどうか.
+    ''' </summary>
+    Public Function IsSyncTime(ByVal dt As DateTime) As Boolean
+        Dim days As Boolean() = {Me.SyncSun, Me.SyncMon, Me.SyncTue, Me.SyncWed, Me.SyncThu, Me.SyncFri, Me.SyncSat}
+        Return Me.EnableSync AndAlso days(dt.DayOfWeek) AndAlso dt.Hour = Me.SyncHour AndAlso dt.Minute = Me.SyncMin
+    End Function
+
+    ''' <summary>
     ''' パラメータをログ出力する.
     ''' </summary>
     Public Overridable Sub PrintParam()

@@ -1,3 +1,6 @@
+Imports System.IO
+Imports System.Net
+
 <Serializable()>
 Public Class ToHttpSetting
     Inherits ToCommonSetting
@@ -19,6 +22,52 @@ Public Class ToHttpSetting
         MyBase.PrintParam()
         RouterLog.Write(RouterLogLevel.Info, "アップロードURL   = [" & Me._UpUrl & "]")
         RouterLog.Write(RouterLogLevel.Info, "エンコーディング  = [" & Me._Encoding.ToString() & "]")
+    End Sub
+
+    ''' <summary>
+    ''' ファイルイベントを UpUrl に multipart/form-data で POST する.
+    ''' </summary>
+    ''' <param name="eventType">イベント種別</param>
+    ''' <param name="fpath">ファイルのフルパス</param>
+    Public Sub PostFile(ByVal eventType As WatcherChangeTypes, ByVal fpath As String)
+        Dim enc As System.Text.Encoding = System.Text.Encoding.GetEncoding(Me._Encoding)
+        Dim boundary As String = "----FileRouter" & DateTime.Now.Ticks.ToString("x")
+        Dim req As HttpWebRequest = CType(WebRequest.Create(Me._UpUrl), HttpWebRequest)
+        req.Method = "POST"
+        req.ContentType = "multipart/form-data; boundary=" & boundary
+        req.KeepAlive = False
+        ' 1: 自己署名証明書でも接続を許可する
+        If Me._SslLevel = 1 Then
+            req.ServerCertificateValidationCallback = Function(s, c, ch, err) True
+        End If
+
+        Using body As New MemoryStream()
+            Dim fields As String(,) = {{Me._AttrEventType, eventType.ToString()}, {Me._AttrWatchDir, Me.WatchDir}, {Me._AttrFullPath, fpath}}
+            For i As Integer = 0 To fields.GetLength(0) - 1
+                WriteText(body, enc, "--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""" & fields(i, 0) & """" & vbCrLf & vbCrLf & fields(i, 1) & vbCrLf)
+            Next
+            If File.Exists(fpath) Then
+                WriteText(body, enc, "--" & boundary & vbCrLf & "Content-Disposition: form-data; name=""" & Me._AttrUploadFile & """; filename=""" & Path.GetFileName(fpath) & """" & vbCrLf & "Content-Type: application/octet-stream" & vbCrLf & vbCrLf)
+                Dim data As Byte() = File.ReadAllBytes(fpath)
+                body.Write(data, 0, data.Length)
+                WriteText(body, enc, vbCrLf)
+            End If
+            WriteText(body, enc, "--" & boundary & "--" & vbCrLf)
+
+            req.ContentLength = body.Length
+            Using rs As Stream = req.GetRequestStream()
+                body.WriteTo(rs)
+            End Using
+        End Using
+
+        Using res As HttpWebResponse = CType(req.GetResponse(), HttpWebResponse)
+            res.Close()
+        End Using
+    End Sub
+
+    Private Shared Sub WriteText(ByVal stm As Stream, ByVal enc As System.Text.Encoding, ByVal text As String)
+        Dim b As Byte() = enc.GetBytes(text)
+        stm.Write(b, 0, b.Length)
     End Sub
 
 #Region "Properties"

@@ -1,0 +1,143 @@
+Imports RouterManager
+
+''' <summary>
+''' The routing table's jobs, through RoutingTableToF and RouterSettingsToF as the manager joins them.
+''' </summary>
+Public Class ManagerTests
+    Implements IDisposable
+
+    Private ReadOnly _Shown As New List(Of String)
+    Private ReadOnly _Table As New RoutingTableToF()
+
+    Public Sub New()
+        _Table.Show()
+    End Sub
+
+    ' Removes the routes that the test made.
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each item As ListViewItem In _Table.LvRoutingList.Items
+            If item.SubItems(2).Text.StartsWith("test-") Then
+                _Table.LvRoutingList.SelectedItems.Clear()
+                item.Selected = True
+                CallPrivate(_Table, "RoutingStop_Click", Nothing, EventArgs.Empty)
+                File.Delete(item.SubItems(5).Text)
+            End If
+        Next
+        _Table.Dispose()
+    End Sub
+
+    ''' <summary>Makes a route through 作成, filling the dialog as a person would.</summary>
+    Private Function Create(ByVal index As Integer, ByVal fill As Action(Of RouterSettingsToF)) As ListViewItem
+        _Table.CmbDest.SelectedIndex = index
+        Dim before As Integer = _Table.LvRoutingList.Items.Count
+        Using Answer(_Shown, Sub(f)
+                                 Dim dlg As RouterSettingsToF = CType(f, RouterSettingsToF)
+                                 dlg.TxtName.Text = "test-" & index
+                                 dlg.TxtMemo.Text = "memo"
+                                 dlg.TxtWatchDir.Text = Path.GetTempPath()
+                                 fill(dlg)
+                                 CallPrivate(dlg, "BtnSave_Click", Nothing, EventArgs.Empty)
+                                 If Not dlg.IsDisposed Then dlg.Close()
+                             End Sub)
+            CallPrivate(_Table, "BtnCreateRouting_Click", Nothing, EventArgs.Empty)
+        End Using
+        Return If(_Table.LvRoutingList.Items.Count > before, _Table.LvRoutingList.Items.Cast(Of ListViewItem)().First(Function(i) i.SubItems(2).Text = "test-" & index), Nothing)
+    End Function
+
+    Private Sub SelectItem(ByVal item As ListViewItem)
+        _Table.LvRoutingList.SelectedItems.Clear()
+        item.Selected = True
+    End Sub
+
+    <Fact>
+    Public Sub CreatesARouteOfEachProtocol()
+        Dim protos As String() = {"FileSystem", "FTP", "WebDAV", "MAIL", "HTTP", "USERFILE"}
+        For i As Integer = 0 To 5
+            Dim item As ListViewItem = Create(i, Sub(d) d.TxtUploadUrl.Text = "http://127.0.0.1:8082/")
+            Assert.Equal(protos(i), item.SubItems(1).Text)
+            Assert.Equal({"test-" & i, Path.GetTempPath(), "memo"}, {item.SubItems(2).Text, item.SubItems(3).Text, item.SubItems(4).Text})
+            Assert.True(File.Exists(item.SubItems(5).Text))
+            Assert.NotEqual("", item.SubItems(6).Text)
+            Assert.Equal(protos(i), CType(ToBaseSetting.LoadFromBinaryFile(item.SubItems(5).Text), ToCommonSetting).Proto.ToString())
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub RefusesABadPortOrSizeAndWritesNothing()
+        Dim files As Integer = Directory.GetFiles(RouterEnviron.GetConfRouteToDirPath()).Length
+        Assert.Null(Create(1, Sub(d) d.TxtFtpPortNum.Text = "abc"))
+        Assert.Null(Create(3, Sub(d) d.TxtSmtpPortNum.Text = "x25"))
+        Assert.Null(Create(0, Sub(d) d.TxtLimitSize.Text = "big"))
+        Assert.Equal(3, _Shown.Where(Function(s) s.Contains(":設定エラー")).Count())
+        Assert.Equal(files, Directory.GetFiles(RouterEnviron.GetConfRouteToDirPath()).Length)
+    End Sub
+
+    <Fact>
+    Public Sub EditsARouteInItsOwnFile()
+        Dim item As ListViewItem = Create(1, Sub(d) d.TxtFtpPortNum.Text = "2121")
+        Dim trs As String = item.SubItems(5).Text
+        SelectItem(item)
+        Using Answer(_Shown, Sub(f)
+                                 Dim dlg As RouterSettingsToF = CType(f, RouterSettingsToF)
+                                 Assert.Equal("2121", dlg.TxtFtpPortNum.Text)
+                                 dlg.TxtMemo.Text = "edited"
+                                 CallPrivate(dlg, "BtnSave_Click", Nothing, EventArgs.Empty)
+                             End Sub)
+            CallPrivate(_Table, "LvRoutingList_Edit", Nothing, EventArgs.Empty)
+        End Using
+        Assert.Equal("edited", item.SubItems(4).Text)
+        Assert.Equal(trs, item.SubItems(5).Text)
+        Dim saved As ToFtpSetting = ToBaseSetting.LoadFromBinaryFile(trs)
+        Assert.Equal({"edited", "2121"}, {saved.Memo, saved.PortNum.ToString()})
+    End Sub
+
+    <Fact>
+    Public Sub DeletesARouteAndItsFile()
+        Dim item As ListViewItem = Create(0, Sub(d) Return)
+        SelectItem(item)
+        Using Answer(_Shown, Reply(DialogResult.Yes))
+            CallPrivate(_Table, "RoutingDelete_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.False(File.Exists(item.SubItems(5).Text))
+        Assert.False(_Table.LvRoutingList.Items.Contains(item))
+    End Sub
+
+    <Fact>
+    Public Sub ShowsSavedRoutesAfterARestart()
+        Dim item As ListViewItem = Create(5, Sub(d) d.TxtUserFile.Text = "/bin/true")
+        Using again As New RoutingTableToF()
+            CallPrivate(again, "RoutingListForm_Load", Nothing, EventArgs.Empty)
+            Dim found As ListViewItem = again.LvRoutingList.Items(item.Name)
+            Assert.Equal({"停止", "USERFILE", "test-5", "memo", item.SubItems(6).Text}, {found.Text, found.SubItems(1).Text, found.SubItems(2).Text, found.SubItems(4).Text, found.SubItems(6).Text})
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ShowsTheVersion()
+        Using Answer(_Shown)
+            CallPrivate(_Table, "MenuAbout_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.StartsWith("AboutBox:", _Shown(0))
+        Assert.Contains(Reflection.Assembly.GetEntryAssembly().GetName().Version.ToString(), _Shown(0))
+    End Sub
+
+    <Fact>
+    Public Sub ShowsAndClearsARoutesLog()
+        Dim item As ListViewItem = Create(0, Sub(d) Return)
+        SelectItem(item)
+        Dim log As String = Path.Combine(RouterEnviron.GetLogsDir(), item.Name & ".log")
+        RouterLog.Open(item.Name)
+        RouterLog.Write(RouterLogLevel.Warning, "line one")
+        Using reading As New FileStream(log, FileMode.Open, FileAccess.Read, FileShare.ReadWrite)
+            CallPrivate(_Table, "LogShow_Click", Nothing, EventArgs.Empty)
+        End Using
+        Dim logF As RouterLogF = Application.OpenForms.OfType(Of RouterLogF)().Last()
+        Assert.Equal("test-0 のログ", logF.Text)
+        Assert.Contains("[Warning] line one", logF.TxtLog.Text)
+        logF.Close()
+
+        CallPrivate(_Table, "LogClear_Click", Nothing, EventArgs.Empty)
+        Assert.Equal(0, New FileInfo(log).Length)
+    End Sub
+
+End Class
