@@ -140,4 +140,48 @@ Public Class ManagerTests
         Assert.Equal(0, New FileInfo(log).Length)
     End Sub
 
+    <Fact>
+    Public Sub StartsARouterThatCopiesRenamesAndDeletesThenStopsIt()
+        Dim watch As String = NewDir("mwatch"), target As String = NewDir("mtarget")
+        Dim item As ListViewItem = Create(0, Sub(d)
+                                                 d.TxtWatchDir.Text = watch
+                                                 d.TxtTargetDir.Text = target
+                                                 d.ChkWatchDeleteEvent.Checked = True
+                                                 d.ChkWatchRenameEvent.Checked = True
+                                             End Sub)
+        SelectItem(item)
+        CallPrivate(_Table, "RoutingStart_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("開始", item.Text)
+        Threading.Thread.Sleep(3000)
+        File.WriteAllText(Path.Combine(watch, "a.txt"), "routed")
+        Assert.True(WaitFor(Function() File.Exists(Path.Combine(target, "a.txt"))))
+        File.Move(Path.Combine(watch, "a.txt"), Path.Combine(watch, "b.txt"))
+        Assert.True(WaitFor(Function() File.Exists(Path.Combine(target, "b.txt")) AndAlso Not File.Exists(Path.Combine(target, "a.txt"))))
+        File.Delete(Path.Combine(watch, "b.txt"))
+        Assert.True(WaitFor(Function() Not File.Exists(Path.Combine(target, "b.txt"))))
+
+        CallPrivate(_Table, "RoutingStop_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("停止", item.Text)
+        Dim log As String = File.ReadAllText(Path.Combine(RouterEnviron.GetLogsDir(), item.Name & ".log"))
+        ' Mono's watcher reports a rename as a create and a delete.
+        Assert.Matches("(Created|Renamed) : " & Text.RegularExpressions.Regex.Escape(Path.Combine(watch, "b.txt")), log)
+        Assert.Contains("Deleted : " & Path.Combine(watch, "b.txt"), log)
+    End Sub
+
+    <Fact>
+    Public Sub ShowsAnErrorWhenTheRouterStopsOnAFailedTransfer()
+        Dim watch As String = NewDir("mwatch")
+        Dim item As ListViewItem = Create(1, Sub(d)
+                                                 d.TxtWatchDir.Text = watch
+                                                 d.TxtFtpHostAddr.Text = "127.0.0.1"
+                                                 d.TxtFtpPortNum.Text = "1"
+                                                 d.RdoErrStop.Checked = True
+                                             End Sub)
+        SelectItem(item)
+        CallPrivate(_Table, "RoutingStart_Click", Nothing, EventArgs.Empty)
+        Threading.Thread.Sleep(3000)
+        File.WriteAllText(Path.Combine(watch, "a.txt"), "fails")
+        Assert.True(WaitFor(Function() item.Text = "エラー"))
+    End Sub
+
 End Class

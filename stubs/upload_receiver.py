@@ -7,16 +7,19 @@ import email.parser, http.server, json, os, sys
 class Handler(http.server.BaseHTTPRequestHandler):
     def do_POST(self):
         body = self.rfile.read(int(self.headers['Content-Length']))
-        msg = email.parser.BytesParser().parsebytes(
-            b'Content-Type: ' + self.headers['Content-Type'].encode() + b'\r\n\r\n' + body)
+        # read as latin-1 so that every byte stays one character
+        msg = email.parser.Parser().parsestr(
+            'Content-Type: ' + self.headers['Content-Type'] + '\r\n\r\n' + body.decode('latin-1'))
         fields = {}
         for part in msg.get_payload():
             name = part.get_param('name', header='content-disposition')
             data = part.get_payload(decode=True)
-            if part.get_filename():
-                with open(os.path.join(sys.argv[2], os.path.basename(part.get_filename())), 'wb') as f:
+            filename = part.get_filename()
+            if filename:
+                filename = filename.encode('latin-1').decode('utf-8', 'replace')
+                with open(os.path.join(sys.argv[2], os.path.basename(filename)), 'wb') as f:
                     f.write(data)
-                fields[name] = part.get_filename()
+                fields[name] = filename
             else:
                 fields[name] = data.decode(part.get_content_charset() or 'utf-8')
         with open(os.path.join(sys.argv[2], 'fields.jsonl'), 'a') as f:

@@ -5,9 +5,9 @@ Imports System.IO
 ''' </summary>
 Public Class RouterEnviron
 
-    ''' <summary>実行中のプログラムのフォルダ</summary>
+    ''' <summary>実行中のプログラムのフォルダ（プログラムはこのライブラリと同じフォルダにある）</summary>
     Public Shared Function GetAppDir() As String
-        Return AppDomain.CurrentDomain.BaseDirectory
+        Return Path.GetDirectoryName(GetType(RouterEnviron).Assembly.Location)
     End Function
 
     ''' <summary>ルーティング設定ファイル(.trs)のフォルダ</summary>
