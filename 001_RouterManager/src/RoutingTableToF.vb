@@ -143,7 +143,7 @@ Public Class RoutingTableToF
         Dim verpage As String
         verpage = "http://www.valmedor.jp/filerouter/help.php"
 
-        System.Diagnostics.Process.Start(verpage)
+        RouterEnviron.OpenDocument(verpage)
     End Sub
 
     'ルーティングテーブル表示
@@ -554,7 +554,7 @@ Public Class RoutingTableToF
                         destUrl = Setting.UrlForClient
                     End If
 
-                    System.Diagnostics.Process.Start(destUrl)
+                    RouterEnviron.OpenDocument(destUrl)
                 Case RoutingProtoType.FTP.ToString()
                     Dim epath As String
                     epath = RouterEnviron.GetFtpClientPath()

@@ -123,7 +123,7 @@ Public Class FtpClientF
             Dim LocalPath As String = CombineUnder(Path.GetTempPath(), Now.ToString("yyyyMMddhhmmss") & "_" & Name)
             Dim RemotePath As String = TxtCurrentDir.Text & "/" & Name
             _FtpObj.DownloadFile(LocalPath, RemotePath)
-            System.Diagnostics.Process.Start(LocalPath)
+            RouterEnviron.OpenDocument(LocalPath)
         Catch ex As Exception
             TxtCurrentDir.Text = CurPath
             MessageBox.Show(ex.Message, "FTPクライアント", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -163,7 +163,7 @@ Public Class FtpClientF
                 Dim LocalPath As String = CombineUnder(Path.GetTempPath(), Now.ToString("yyyyMMddhhmmss") & "_" & Name)
                 Dim RemotePath As String = TxtCurrentDir.Text & "/" & Name
                 _FtpObj.DownloadFile(LocalPath, RemotePath)
-                System.Diagnostics.Process.Start(LocalPath)
+                RouterEnviron.OpenDocument(LocalPath)
             ElseIf e.KeyCode = Keys.Delete Then
                 If LvFileList.SelectedItems.Count = 0 Then
                     Return

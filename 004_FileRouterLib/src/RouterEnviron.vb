@@ -36,4 +36,15 @@ Public Class RouterEnviron
         Return Path.Combine(GetAppDir(), "ClientMail.exe")
     End Function
 
+    ''' <summary>
+    ''' URL や文書を既定のアプリケーションで開く（Mono のシェル実行は開けないため xdg-open に渡す）.
+    ''' </summary>
+    Public Shared Sub OpenDocument(ByVal target As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Process.Start(New ProcessStartInfo("xdg-open", """" & target & """") With {.UseShellExecute = False})
+        Else
+            Process.Start(target)
+        End If
+    End Sub
+
 End Class

@@ -54,6 +54,7 @@ End Enum
 		Dim xr As XmlReader = XmlReader.Create(stm)
 
 		Dim doc As New Xml.XPath.XPathDocument(xr)
+		res.Close()
 
 		Dim nav As XPath.XPathNavigator = doc.CreateNavigator()
 

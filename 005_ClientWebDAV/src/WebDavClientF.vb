@@ -179,7 +179,7 @@ Public Class WebDavClientF
 
             _DavObj.DownloadFile(ltempfile, rtempfile)
 
-            Process.Start(ltempfile)
+            RouterEnviron.OpenDocument(ltempfile)
         Catch ex As Exception
             Me.TxtCurrentDir.Text = orguri
             MessageBox.Show(ex.Message, "WebDAVPクライアント", _
@@ -229,7 +229,7 @@ Public Class WebDavClientF
 
                 _DavObj.DownloadFile(ltempfile, rtempfile)
 
-                System.Diagnostics.Process.Start(ltempfile)
+                RouterEnviron.OpenDocument(ltempfile)
 
                 Exit Sub
             ElseIf e.KeyCode = Keys.Delete Then
