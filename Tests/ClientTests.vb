@@ -190,3 +190,43 @@ Public Class WebDavClientTests
         Return "http://127.0.0.1:8081/" & rel & "/"
     End Function
 End Class
+
+Public Class MailClientTests
+
+    <Fact>
+    Public Sub AttachesDroppedFilesRemovesOneAndSends()
+        Dim f As New MailClientF()
+        Dim s As ToMailSetting = RouterTests.Mail("/tmp")
+        f.GetType().GetField("_MailObj", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, s)
+        ' as its Load fills the form from the route
+        f.TxtTo.Text = s.ToAddr
+        f.TxtCc.Text = s.CcAddr
+        f.TxtBcc.Text = s.BccAddr
+        f.TxtBody.Text = s.Body
+        Dim dir As String = NewDir("mail")
+        Dim keep As String = Path.Combine(dir, "keep-" & Path.GetFileName(dir) & ".txt"), drop As String = Path.Combine(dir, "drop.txt")
+        File.WriteAllText(keep, "K")
+        File.WriteAllText(drop, "D")
+        Dim e As New DragEventArgs(New DataObject(DataFormats.FileDrop, {keep, drop, keep}), 0, 0, 0, DragDropEffects.Copy, DragDropEffects.None)
+        CallPrivate(f, "LstFiles_DragEnter", f.LstFiles, e)
+        Assert.Equal(DragDropEffects.Copy, e.Effect)
+        CallPrivate(f, "LstFiles_DragDrop", f.LstFiles, e)
+        Assert.Equal(2, f.LstFiles.Items.Count)
+        f.LstFiles.SelectedIndex = 1
+        CallPrivate(f, "LstFiles_KeyDown", f.LstFiles, New KeyEventArgs(Keys.Delete))
+        Assert.Equal({Path.GetFileName(keep)}, f.LstFiles.Items.Cast(Of Object)().Select(Function(i) i.ToString()).ToArray())
+
+        f.TxtSubject.Text = "subject " & Path.GetFileName(dir)
+        Dim shown As New List(Of String)
+        Using Answer(shown)
+            CallPrivate(f, "BtnSend_Click", Nothing, EventArgs.Empty)
+        End Using
+        Assert.True(WaitFor(Function() Directory.GetFiles(Path.Combine(Srv, "mail", "new")).Any(Function(m) File.ReadAllText(m).Contains(f.TxtSubject.Text))), String.Join(" / ", shown))
+        Dim mail As String = Directory.GetFiles(Path.Combine(Srv, "mail", "new")).Select(Function(m) File.ReadAllText(m)).First(Function(m) m.Contains(f.TxtSubject.Text))
+        Assert.Contains(Path.GetFileName(keep), mail)
+        Assert.DoesNotContain("drop.txt", mail)
+        Assert.Contains("Cc: cc@example.com", mail)
+        Assert.Matches("X-RcptTo: .*bcc@example.com", mail)
+    End Sub
+
+End Class

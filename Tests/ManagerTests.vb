@@ -184,4 +184,45 @@ Public Class ManagerTests
         Assert.True(WaitFor(Function() item.Text = "エラー"))
     End Sub
 
+    <Fact>
+    Public Sub StartsEachRoutesClientAndTheHelp()
+        Dim target As String = NewDir("explore")
+        Dim items As ListViewItem() = {
+            Create(0, Sub(d)
+                          d.TxtTargetDir.Text = target
+                          d.ChkEnableFsAuth.Checked = True
+                          d.TxtFsUserId.Text = "someone"
+                      End Sub),
+            Create(4, Sub(d) d.TxtUploadUrl.Text = "http://127.0.0.1:8082/up"),
+            Create(1, Sub(d)
+                          d.TxtFtpHostAddr.Text = "127.0.0.1"
+                          d.TxtFtpPortNum.Text = "2121"
+                          d.TxtFtpUser.Text = "user"
+                          d.TxtFtpPasswd.Text = "pass"
+                      End Sub),
+            Create(2, Sub(d)
+                          d.TxtDavUploadUrl.Text = "http://127.0.0.1:8081/"
+                          d.TxtDavUserId.Text = "user"
+                          d.TxtDavPasswd.Text = "pass"
+                      End Sub),
+            Create(3, Sub(d) Return)}
+        For Each item As ListViewItem In items
+            SelectItem(item)
+            CallPrivate(_Table, "ExecClient_Click", Nothing, EventArgs.Empty)
+        Next
+        CallPrivate(_Table, "MenuHelp_Click", Nothing, EventArgs.Empty)
+
+        Assert.True(WaitFor(Function() StubCalls().Contains("help.php")))
+        Assert.Contains("net use " & target & " ", StubCalls())
+        Assert.Contains("explorer /e, " & target, StubCalls())
+        Assert.Contains("open http://127.0.0.1:8082/up", StubCalls())
+        ' Each client opens on the route's file: its window is titled after the route.
+        For Each title As String In {"test-1 \[127.0.0.1:2121 \]", "test-2 \[http://127.0.0.1:8081/ \]", "^test-3$"}
+            Assert.True(WaitFor(Function() Process.Start(New ProcessStartInfo("xdotool", "search --name """ & title & """") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd() <> ""), title)
+        Next
+        For Each item As ListViewItem In items.Skip(2)
+            Process.Start("pkill", "-f " & item.SubItems(5).Text).WaitForExit()
+        Next
+    End Sub
+
 End Class
