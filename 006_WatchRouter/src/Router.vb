@@ -94,19 +94,21 @@ Public Class Router
     Private Sub Send(ByVal eventType As WatcherChangeTypes, ByVal fpath As String, ByVal oldPath As String)
         Dim isDir As Boolean = Directory.Exists(fpath)
         Dim rel As String = Me.RelPath(fpath).Replace("\", "/")
+        Dim oldRel As String = If(oldPath Is Nothing, Nothing, Me.RelPath(oldPath).Replace("\", "/"))
         Dim created As Boolean = eventType = WatcherChangeTypes.Created OrElse eventType = WatcherChangeTypes.Changed
 
         Select Case _Setting.Proto
             Case RoutingProtoType.FileSystem
                 Dim fs As ToFsSetting = CType(_Setting, ToFsSetting)
                 Dim dest As String = Path.Combine(fs.TargetDir, rel)
+                Dim oldDest As String = If(oldRel Is Nothing, Nothing, Path.Combine(fs.TargetDir, oldRel))
                 If eventType = WatcherChangeTypes.Deleted Then
                     If File.Exists(dest) Then File.Delete(dest)
                     If Directory.Exists(dest) Then Directory.Delete(dest, True)
-                ElseIf eventType = WatcherChangeTypes.Renamed AndAlso File.Exists(Path.Combine(fs.TargetDir, Me.RelPath(oldPath))) Then
-                    File.Move(Path.Combine(fs.TargetDir, Me.RelPath(oldPath)), dest)
-                ElseIf eventType = WatcherChangeTypes.Renamed AndAlso Directory.Exists(Path.Combine(fs.TargetDir, Me.RelPath(oldPath))) Then
-                    Directory.Move(Path.Combine(fs.TargetDir, Me.RelPath(oldPath)), dest)
+                ElseIf eventType = WatcherChangeTypes.Renamed AndAlso File.Exists(oldDest) Then
+                    File.Move(oldDest, dest)
+                ElseIf eventType = WatcherChangeTypes.Renamed AndAlso Directory.Exists(oldDest) Then
+                    Directory.Move(oldDest, dest)
                 ElseIf isDir Then
                     Directory.CreateDirectory(dest)
                 Else
@@ -119,7 +121,7 @@ Public Class Router
                 If eventType = WatcherChangeTypes.Deleted Then
                     ftp.DeleteFile(rel)
                 ElseIf eventType = WatcherChangeTypes.Renamed Then
-                    ftp.Rename(Me.RelPath(oldPath).Replace("\", "/"), Path.GetFileName(fpath))
+                    ftp.Rename(oldRel, Path.GetFileName(fpath))
                 Else
                     Me.MakeParents(rel, AddressOf ftp.MakeDirectory)
                     If isDir Then
@@ -134,7 +136,7 @@ Public Class Router
                 If eventType = WatcherChangeTypes.Deleted Then
                     dav.DeleteFile(rel)
                 ElseIf eventType = WatcherChangeTypes.Renamed Then
-                    dav.RenameFile(Me.RelPath(oldPath).Replace("\", "/"), rel)
+                    dav.RenameFile(oldRel, rel)
                 Else
                     Me.MakeParents(rel, AddressOf dav.MakeCollection)
                     If isDir Then
