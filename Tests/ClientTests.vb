@@ -13,7 +13,7 @@ Public MustInherit Class FileClientTests
     Protected ReadOnly Shown As New List(Of String)
     Protected ReadOnly Id As String = "c-" & Guid.NewGuid().ToString("N").Substring(0, 8)
     Protected Form As Form
-    Private ReadOnly Lv As ListView
+    Protected ReadOnly Lv As ListView
     Private ReadOnly Cur As TextBox
 
     ''' <summary>The server's folder on this machine.</summary>
@@ -55,7 +55,7 @@ Public MustInherit Class FileClientTests
     End Sub
 
     <Fact>
-    Public Sub OpensFoldersGoesUpAndListsAgain()
+    Public Overridable Sub OpensFoldersGoesUpAndListsAgain()
         Assert.Contains(Id, Names())
         Pick(Id)
         CallPrivate(Form, "LvFileList_DoubleClick", Lv, EventArgs.Empty)
@@ -165,6 +165,18 @@ Public Class FtpClientTests
     Protected Overrides Function DirText(ByVal rel As String) As String
         Return "/" & rel
     End Function
+
+    ''' <summary>Also reads the 更新日時 of LIST's two date forms: "Dec 05 09:07" for a recent file, "Jan 02  2025" for an older one.</summary>
+    <Fact>
+    Public Overrides Sub OpensFoldersGoesUpAndListsAgain()
+        Dim recent As DateTime = DateTime.UtcNow.Date.AddHours(9).AddMinutes(7)
+        Dim older As New DateTime(recent.Year - 1, 1, 2, 0, 0, 0, DateTimeKind.Utc)
+        File.SetLastWriteTimeUtc(Path.Combine(Root, Id, Id & "-a.txt"), recent)
+        Directory.SetLastWriteTimeUtc(Path.Combine(Root, Id, "sub"), older)
+        MyBase.OpensFoldersGoesUpAndListsAgain()
+        Dim stamps As String() = Lv.Items.Cast(Of ListViewItem)().Where(Function(i) i.Text <> "new.txt").OrderBy(Function(i) i.Text).Select(Function(i) i.SubItems(2).Text).ToArray()
+        Assert.Equal({recent.ToString("yyyy-MM-dd") & " 09:07:00", older.ToString("yyyy-MM-dd") & " 12:00:00"}, stamps)
+    End Sub
 End Class
 
 Public Class WebDavClientTests

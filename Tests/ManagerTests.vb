@@ -225,24 +225,4 @@ Public Class ManagerTests
         Next
     End Sub
 
-    <Fact>
-    Public Sub RunsTheBackupOfAStoppedRouteAtItsTime()
-        Dim watch As String = NewDir("mwatch"), target As String = NewDir("mtarget")
-        File.WriteAllText(Path.Combine(watch, "old.txt"), "kept")
-        Dim item As ListViewItem = Create(0, Sub(d)
-                                                 d.TxtWatchDir.Text = watch
-                                                 d.TxtTargetDir.Text = target
-                                             End Sub)
-        If Now.Second > 50 Then Threading.Thread.Sleep(10000)
-        Dim s As ToFsSetting = item.Tag
-        s.EnableSync = True
-        s.SyncExecInStopping = True
-        s.SyncHour = Now.Hour
-        s.SyncMin = Now.Minute
-        s.SyncSun = True : s.SyncMon = True : s.SyncTue = True : s.SyncWed = True : s.SyncThu = True : s.SyncFri = True : s.SyncSat = True
-        s.SaveToBinaryFile()
-        CallPrivate(_Table, "SyncTimer_Tick", Nothing, EventArgs.Empty)
-        Assert.True(WaitFor(Function() File.Exists(Path.Combine(target, "old.txt"))))
-    End Sub
-
 End Class

@@ -36,11 +36,6 @@ Public Class RoutingTableToF
 
             LoadRoutingList()
 
-            '停止中のルーティングのバックアップ
-            Dim syncTimer As New Timer(Me.components) With {.Interval = 10000}
-            AddHandler syncTimer.Tick, AddressOf SyncTimer_Tick
-            syncTimer.Start()
-
             '自動開始
             For Each item As ListViewItem In Me.LvRoutingList.Items
                 Dim Setteing As ToCommonSetting
@@ -432,24 +427,6 @@ Public Class RoutingTableToF
             MessageBox.Show(ex.Message, "ファイルルーター例外発生", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-    End Sub
-
-    '停止中のルーターのバックアップ起動（ルーターを /backup で1回実行する）
-    Private _LastSync As DateTime = DateTime.MinValue
-    Private Sub SyncTimer_Tick(ByVal sender As Object, ByVal e As EventArgs)
-        Dim nowMin As DateTime = Now.AddSeconds(-Now.Second)
-        If nowMin <= _LastSync Then Exit Sub
-        _LastSync = nowMin
-
-        For Each item As ListViewItem In Me.LvRoutingList.Items
-            Dim Setting As ToCommonSetting = CType(item.Tag, ToCommonSetting)
-            If Not IsActiveRouter(item.Name) AndAlso Setting.SyncExecInStopping AndAlso Setting.IsSyncTime(nowMin) Then
-                Dim psi As New ProcessStartInfo(RouterEnviron.GetWatchRouterPath(), """" + item.SubItems(5).Text + """ /backup")
-                psi.UseShellExecute = False
-                psi.CreateNoWindow = True
-                Process.Start(psi)
-            End If
-        Next
     End Sub
 
     'ルーター起動

@@ -147,7 +147,7 @@ Public Class ToFtpSetting
 
                 Dim mstr As String = fields(fields.Length - 4) & " " & fields(fields.Length - 3) & " " & fields(fields.Length - 2)
                 Dim dt As DateTime
-                If DateTime.TryParse(mstr, dt) Then
+                If DateTime.TryParseExact(mstr, {"MMM d HH:mm", "MMM d yyyy"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
                     ts = dt.ToString("yyyy-MM-dd hh:mm:ss")
                 End If
                 sz = fields(fields.Length - 5)
