@@ -30,7 +30,8 @@ Public MustInherit Class FileClientTests
         Form = Open()
         Lv = CType(Form.Controls.Find("LvFileList", True)(0), ListView)
         Cur = CType(Form.Controls.Find("TxtCurrentDir", True)(0), TextBox)
-        Dim h As IntPtr = Lv.Handle
+        ' The handles a shown form has: the transfer threads read the path box through the form.
+        Dim h As IntPtr = Lv.Handle, fh As IntPtr = Form.Handle
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
@@ -74,15 +75,19 @@ Public MustInherit Class FileClientTests
     <Fact>
     Public Sub OpensAFileThroughTheOpenerButNoProgram()
         File.WriteAllText(Path.Combine(Root, Id, "tool.exe"), "X")
+        File.WriteAllText(Path.Combine(Root, Id, Id & "-saver.scr"), "X")
         Visit(Id)
-        Pick("tool.exe")
-        CallPrivate(Form, "LvFileList_DoubleClick", Lv, EventArgs.Empty)
+        For Each program As String In {"tool.exe", Id & "-saver.scr"}
+            Pick(program)
+            CallPrivate(Form, "LvFileList_DoubleClick", Lv, EventArgs.Empty)
+        Next
         Pick(Id & "-a.txt")
         CallPrivate(Form, "LvFileList_DoubleClick", Lv, EventArgs.Empty)
         Assert.True(WaitFor(Function() StubCalls().Contains("_" & Id & "-a.txt")))
         Dim opened As String = StubCalls().Split({vbLf}, StringSplitOptions.None).Last(Function(l) l.Contains(Id)).Substring(5)
         Assert.Equal("A", File.ReadAllText(opened))
         Assert.DoesNotContain("tool.exe", StubCalls())
+        Assert.DoesNotContain(Id & "-saver.scr", StubCalls())
     End Sub
 
     <Fact>
@@ -118,7 +123,7 @@ Public MustInherit Class FileClientTests
     End Sub
 
     <Fact>
-    Public Sub DeletesFilesAndFoldersAfterThePrompt()
+    Public Overridable Sub DeletesFilesAndFoldersAfterThePrompt()
         Visit(Id)
         Pick(Id & "-a.txt", "sub")
         Using Answer(Shown, Reply(DialogResult.Yes))
@@ -166,16 +171,23 @@ Public Class FtpClientTests
         Return "/" & rel
     End Function
 
-    ''' <summary>Also reads the 更新日時 of LIST's two date forms: "Dec 05 09:07" for a recent file, "Jan 02  2025" for an older one.</summary>
+    ''' <summary>Also reads the 更新日時 of LIST's two date forms: "Dec 05 15:07" for a recent file, "Jan 02  2025" for an older one.</summary>
     <Fact>
     Public Overrides Sub OpensFoldersGoesUpAndListsAgain()
-        Dim recent As DateTime = DateTime.UtcNow.Date.AddHours(9).AddMinutes(7)
+        Dim recent As DateTime = DateTime.UtcNow.Date.AddHours(15).AddMinutes(7)
         Dim older As New DateTime(recent.Year - 1, 1, 2, 0, 0, 0, DateTimeKind.Utc)
         File.SetLastWriteTimeUtc(Path.Combine(Root, Id, Id & "-a.txt"), recent)
         Directory.SetLastWriteTimeUtc(Path.Combine(Root, Id, "sub"), older)
         MyBase.OpensFoldersGoesUpAndListsAgain()
         Dim stamps As String() = Lv.Items.Cast(Of ListViewItem)().Where(Function(i) i.Text <> "new.txt").OrderBy(Function(i) i.Text).Select(Function(i) i.SubItems(2).Text).ToArray()
-        Assert.Equal({recent.ToString("yyyy-MM-dd") & " 09:07:00", older.ToString("yyyy-MM-dd") & " 12:00:00"}, stamps)
+        Assert.Equal({recent.ToString("yyyy-MM-dd") & " 15:07:00", older.ToString("yyyy-MM-dd") & " 00:00:00"}, stamps)
+    End Sub
+
+    ''' <summary>Also a symbolic link in the folder, which LIST shows as "link -> b.txt".</summary>
+    <Fact>
+    Public Overrides Sub DeletesFilesAndFoldersAfterThePrompt()
+        Process.Start("ln", "-s b.txt " & Path.Combine(Root, Id, "sub", "link")).WaitForExit()
+        MyBase.DeletesFilesAndFoldersAfterThePrompt()
     End Sub
 End Class
 

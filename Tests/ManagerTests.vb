@@ -112,6 +112,34 @@ Public Class ManagerTests
         End Using
     End Sub
 
+    ''' <summary>Two auto-start routes whose start throws (a priority that the dialog never saved) around one that starts.</summary>
+    <Fact>
+    Public Sub AutoStartsEachRouteEvenWhenOneFailsToStart()
+        Dim files As New List(Of String)
+        For Each prio As ProcessPriorityClass In {0, ProcessPriorityClass.Normal, 0}
+            Dim s As ToFsSetting = RouterTests.Common(Of ToFsSetting)(NewDir("awatch"))
+            s.TargetDir = NewDir("atarget")
+            s.AutoStart = True
+            s.RouterPriority = prio
+            s.SettingFile = Path.Combine(RouterEnviron.GetConfRouteToDirPath(), Guid.NewGuid().ToString() & ".trs")
+            s.SaveToBinaryFile()
+            files.Add(s.SettingFile)
+        Next
+        Try
+            Using again As New RoutingTableToF()
+                Using Answer(_Shown)
+                    CallPrivate(again, "RoutingListForm_Load", Nothing, EventArgs.Empty)
+                End Using
+                Assert.Equal({"エラー", "自動開始", "エラー"}, files.Select(Function(f) again.LvRoutingList.Items(Path.GetFileNameWithoutExtension(f)).Text).ToArray())
+            End Using
+        Finally
+            For Each f As String In files
+                Process.Start("pkill", "-f " & f).WaitForExit()
+                File.Delete(f)
+            Next
+        End Try
+    End Sub
+
     <Fact>
     Public Sub ShowsTheVersion()
         Using Answer(_Shown)

@@ -109,18 +109,36 @@ Public Class RouterTests
         Assert.False(File.Exists(Path.Combine(Srv, "ftp", sub1, "d.txt")))
     End Sub
 
+    ''' <summary>Into a base folder whose name has capitals, as the server's names are case-sensitive.</summary>
     <Fact>
     Public Sub WebDavUploadsIntoANewCollectionRenamesAndDeletes()
-        Dim r As New Router(Dav(_Watch))
+        Dim s As ToWebDavSetting = Dav(_Watch)
+        Dim baseDir As String = Directory.CreateDirectory(Path.Combine(Srv, "dav", "Base-" & Path.GetFileName(_Watch))).FullName
+        s.UploadUrl = "http://127.0.0.1:8081/" & Path.GetFileName(baseDir)
+        Dim r As New Router(s)
         Dim sub1 As String = Path.GetFileName(_Watch)
         Dim f As String = NewFile(sub1 & "/e.txt")
         Assert.True(r.Route(WatcherChangeTypes.Created, f))
-        Assert.Equal("AAAAAAAAAA", File.ReadAllText(Path.Combine(Srv, "dav", sub1, "e.txt")))
+        Assert.Equal("AAAAAAAAAA", File.ReadAllText(Path.Combine(baseDir, sub1, "e.txt")))
         File.Move(f, Path.Combine(_Watch, sub1, "f.txt"))
         Assert.True(r.Route(WatcherChangeTypes.Renamed, Path.Combine(_Watch, sub1, "f.txt"), f))
-        Assert.True(File.Exists(Path.Combine(Srv, "dav", sub1, "f.txt")))
+        Assert.True(File.Exists(Path.Combine(baseDir, sub1, "f.txt")))
         Assert.True(r.Route(WatcherChangeTypes.Deleted, Path.Combine(_Watch, sub1, "f.txt")))
-        Assert.False(File.Exists(Path.Combine(Srv, "dav", sub1, "f.txt")))
+        Assert.False(File.Exists(Path.Combine(baseDir, sub1, "f.txt")))
+    End Sub
+
+    ''' <summary>SSL level 1 lets a self-signed certificate (a chain error) through for the route's own FTP host only.</summary>
+    <Fact>
+    Public Sub FtpSslLevelOneTrustsOnlyItsOwnHostsSelfSignedCertificate()
+        Dim s As ToFtpSetting = Ftp(_Watch)
+        s.EnableSsl = True
+        s.SslLevel = 1
+        Assert.False(New Router(s).Route(WatcherChangeTypes.Created, NewFile("ssl.txt")))
+        Dim check As Net.Security.RemoteCertificateValidationCallback = Net.ServicePointManager.ServerCertificateValidationCallback
+        Net.ServicePointManager.ServerCertificateValidationCallback = Nothing
+        Assert.True(check("127.0.0.1", Nothing, Nothing, Net.Security.SslPolicyErrors.RemoteCertificateChainErrors))
+        Assert.False(check("other.example", Nothing, Nothing, Net.Security.SslPolicyErrors.RemoteCertificateChainErrors))
+        Assert.False(check("127.0.0.1", Nothing, Nothing, Net.Security.SslPolicyErrors.RemoteCertificateNameMismatch))
     End Sub
 
     <Fact>
@@ -128,6 +146,20 @@ Public Class RouterTests
         Dim name As String = "mail-" & Guid.NewGuid().ToString("N") & ".txt"
         Assert.True(New Router(Mail(_Watch)).Route(WatcherChangeTypes.Created, NewFile(name)))
         Assert.True(WaitFor(Function() Directory.GetFiles(Path.Combine(Srv, "mail", "new")).Any(Function(m) File.ReadAllText(m).Contains(name))))
+    End Sub
+
+    ''' <summary>A send that fails frees the attached file and puts back the certificate check it had loosened.</summary>
+    <Fact>
+    Public Sub AFailedMailSendReleasesTheFileAndTheCertificateCheck()
+        Dim s As ToMailSetting = Mail(_Watch)
+        s.PortNum = 1
+        s.EnableSsl = True
+        s.SslLevel = 1
+        Dim check As Net.Security.RemoteCertificateValidationCallback = Net.ServicePointManager.ServerCertificateValidationCallback
+        Dim f As String = NewFile("unsent.txt")
+        Assert.False(New Router(s).Route(WatcherChangeTypes.Created, f))
+        Assert.Same(check, Net.ServicePointManager.ServerCertificateValidationCallback)
+        File.Open(f, FileMode.Open, FileAccess.ReadWrite, FileShare.None).Dispose()
     End Sub
 
     <Fact>

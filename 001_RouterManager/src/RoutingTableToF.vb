@@ -46,9 +46,17 @@ Public Class RoutingTableToF
                 If Setteing.AutoStart = True Then
                     Dim fpath As String
                     fpath = item.SubItems(5).Text
-                    StartRouter(item.Name, fpath, Setteing.RouterPriority)
-                    item.Text = "自動開始"
-                    item.ImageIndex = 0
+                    ' A route that fails to start is marked as an error, and the other routes still start.
+                    Try
+                        StartRouter(item.Name, fpath, Setteing.RouterPriority)
+                        item.Text = "自動開始"
+                        item.ImageIndex = 0
+                    Catch ex As Exception
+                        RouterLog.WriteException(ex)
+                        item.Text = "エラー"
+                        item.ImageIndex = 2
+                        MessageBox.Show(ex.Message, "ファイルルーター例外発生", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    End Try
                 Else
                     item.Text = "停止"
                     item.ImageIndex = 1
@@ -481,6 +489,7 @@ Public Class RoutingTableToF
         Catch ex As Exception
             RouterLog.WriteException(ex)
         End Try
+        p.Dispose()
     End Sub
 
     'ルーター削除

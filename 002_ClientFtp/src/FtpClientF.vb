@@ -116,11 +116,11 @@ Public Class FtpClientF
 
             '実行ファイルの場合は起動しません
             Dim ext As String = Path.GetExtension(Name).ToLower().Replace(".", "")
-            If ext = "exe" Or ext = "dll" Or ext = "com" Or ext = "inf" Or ext = "sys" Or ext = "vxd" Or ext = "bat" Then
+            If ext = "exe" Or ext = "dll" Or ext = "com" Or ext = "inf" Or ext = "sys" Or ext = "vxd" Or ext = "bat" Or RouterEnviron.ScriptExts.Contains(ext) Then
                 Return
             End If
 
-            Dim LocalPath As String = CombineUnder(Path.GetTempPath(), Now.ToString("yyyyMMddhhmmss") & "_" & Name)
+            Dim LocalPath As String = CombineUnder(Path.GetTempPath(), Now.ToString("yyyyMMddHHmmss") & "_" & Name)
             Dim RemotePath As String = TxtCurrentDir.Text & "/" & Name
             _FtpObj.DownloadFile(LocalPath, RemotePath)
             RouterEnviron.OpenDocument(LocalPath)
@@ -156,11 +156,11 @@ Public Class FtpClientF
 
                 '実行ファイルの場合は起動しません
                 Dim ext As String = Path.GetExtension(Name).ToLower().Replace(".", "")
-                If ext = "exe" Or ext = "dll" Or ext = "com" Or ext = "inf" Or ext = "sys" Or ext = "vxd" Or ext = "bat" Then
+                If ext = "exe" Or ext = "dll" Or ext = "com" Or ext = "inf" Or ext = "sys" Or ext = "vxd" Or ext = "bat" Or RouterEnviron.ScriptExts.Contains(ext) Then
                     Return
                 End If
 
-                Dim LocalPath As String = CombineUnder(Path.GetTempPath(), Now.ToString("yyyyMMddhhmmss") & "_" & Name)
+                Dim LocalPath As String = CombineUnder(Path.GetTempPath(), Now.ToString("yyyyMMddHHmmss") & "_" & Name)
                 Dim RemotePath As String = TxtCurrentDir.Text & "/" & Name
                 _FtpObj.DownloadFile(LocalPath, RemotePath)
                 RouterEnviron.OpenDocument(LocalPath)
@@ -269,9 +269,11 @@ Public Class FtpClientF
             _LoadFrm.BtnNavi.ImageIndex = 0
             _LoadFrm.Start()
 
+            '転送スレッドは終了時に_LoadFrmをNothingにするため、ローカルに持って表示する
+            Dim LoadFrm As LoadingF = _LoadFrm
             Dim t As New System.Threading.Thread(AddressOf UploadThread)
             t.Start(FileList)
-            _LoadFrm.ShowDialog()
+            LoadFrm.ShowDialog()
             'LoadFrmをCloseしてもThreadが動いている限り、ShowDialogは終了しないため、ここでThreadを終了させる
             If t.IsAlive Then
                 t.Abort()
@@ -301,12 +303,14 @@ Public Class FtpClientF
                 PerRaito = 1
             End If
 
+            'カレントディレクトリはフォームのスレッドで読む
+            Dim CurDir As String = Me.Invoke(New Func(Of String)(Function() TxtCurrentDir.Text))
             For Each Src As String In FileList
                 Dim Dest As String
-                If TxtCurrentDir.Text = "/" Then
-                    Dest = TxtCurrentDir.Text & Path.GetFileName(Src)
+                If CurDir = "/" Then
+                    Dest = CurDir & Path.GetFileName(Src)
                 Else
-                    Dest = TxtCurrentDir.Text & "/" & Path.GetFileName(Src)
+                    Dest = CurDir & "/" & Path.GetFileName(Src)
                 End If
 
                 If Not IsNothing(_LoadFrm) Then
@@ -338,8 +342,8 @@ Public Class FtpClientF
     End Sub
 
     Private Sub UploadDir(ByVal lpath As String, ByVal rpath As String)
-        Dim RemoteDirName As String = Path.GetDirectoryName(rpath)
-        Dim LocalDirName As String = Path.GetFileName(rpath)
+        Dim RemoteDirName As String = rpath.Substring(0, rpath.LastIndexOf("/"))
+        Dim LocalDirName As String = rpath.Substring(rpath.LastIndexOf("/") + 1)
         Dim IsExists As Boolean = False
         Dim lst = _FtpObj.ListCmd(RemoteDirName)
         For Each rec As NListResponse In lst
@@ -441,9 +445,11 @@ Public Class FtpClientF
             _LoadFrm.BtnNavi.ImageIndex = 1
             _LoadFrm.Start()
 
+            '転送スレッドは終了時に_LoadFrmをNothingにするため、ローカルに持って表示する
+            Dim LoadFrm As LoadingF = _LoadFrm
             Dim t As New System.Threading.Thread(AddressOf DownloadThread)
             t.Start(FList)
-            _LoadFrm.ShowDialog()
+            LoadFrm.ShowDialog()
             'LoadFrmをCloseしてもThreadが動いている限り、ShowDialogは終了しないため、ここでThreadを終了させる
             If t.IsAlive Then
                 t.Abort()
@@ -479,17 +485,18 @@ Public Class FtpClientF
             If PerRaito < 1 Then
                 PerRaito = 1
             End If
-            _LoadFrm.AddProgress(PerRaito)
+            'カレントディレクトリはフォームのスレッドで読む
+            Dim CurDir As String = Me.Invoke(New Func(Of String)(Function() TxtCurrentDir.Text))
 
             For Each obj As DownloadFile In FileList
                 Dim LocalName As String = CombineUnder(Dest, obj.FileName)
                 Dim FileType As FtpFileType = obj.FileType
                 Dim RemoteName As String
 
-                If TxtCurrentDir.Text = "/" Then
-                    RemoteName = TxtCurrentDir.Text & Path.GetFileName(LocalName)
+                If CurDir = "/" Then
+                    RemoteName = CurDir & Path.GetFileName(LocalName)
                 Else
-                    RemoteName = TxtCurrentDir.Text & "/" & Path.GetFileName(LocalName)
+                    RemoteName = CurDir & "/" & Path.GetFileName(LocalName)
                 End If
 
                 If Not IsNothing(_LoadFrm) Then

@@ -74,7 +74,7 @@ Public Class MailClientF
             Dim files() As String = CType(e.Data.GetData(DataFormats.FileDrop), String())
             For Each file As String In files
                 If System.IO.File.Exists(file) = False Then
-                    Exit Sub
+                    Continue For
                 End If
 
                 Dim exist As Boolean = False

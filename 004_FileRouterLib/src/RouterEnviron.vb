@@ -36,6 +36,9 @@ Public Class RouterEnviron
         Return Path.Combine(GetAppDir(), "ClientMail.exe")
     End Function
 
+    ''' <summary>開くとシェルが実行するスクリプトなどの拡張子（クライアントはダウンロードしても開かない）</summary>
+    Public Shared ReadOnly ScriptExts As String() = {"cmd", "scr", "pif", "cpl", "msi", "msp", "hta", "js", "jse", "vbs", "vbe", "wsf", "wsh", "ws", "wsc", "ps1", "reg", "lnk", "url", "scf", "msc", "jar", "sct", "shs", "application", "gadget"}
+
     ''' <summary>
     ''' URL や文書を既定のアプリケーションで開く（Mono のシェル実行は開けないため xdg-open に渡す）.
     ''' </summary>

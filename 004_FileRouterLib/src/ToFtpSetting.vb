@@ -122,6 +122,13 @@ Public Class ToFtpSetting
 
             Dim sp As String() = {" ", vbTab}
             Dim fields As String() = line.Split(sp, StringSplitOptions.RemoveEmptyEntries)
+            ' Unixの合計行は除き、シンボリックリンクは " -> リンク先" を除く
+            If fields(0) = "total" Then
+                Continue For
+            End If
+            If fields(0).StartsWith("l") AndAlso Array.IndexOf(fields, "->") > 0 Then
+                ReDim Preserve fields(Array.IndexOf(fields, "->") - 1)
+            End If
 
             Dim fname As String = fields(fields.Length - 1)
             ' カレントと親ディレクトリは除く
@@ -135,7 +142,7 @@ Public Class ToFtpSetting
             Dim ftype As FtpFileType
 
             Dim h As String = fields(0).Substring(0, 1).ToLower()
-            If h = "d" Or h = "-" Then
+            If h = "d" Or h = "-" Or h = "l" Then
                 ' Unix
                 attr = fields(0)
 
@@ -148,7 +155,7 @@ Public Class ToFtpSetting
                 Dim mstr As String = fields(fields.Length - 4) & " " & fields(fields.Length - 3) & " " & fields(fields.Length - 2)
                 Dim dt As DateTime
                 If DateTime.TryParseExact(mstr, {"MMM d HH:mm", "MMM d yyyy"}, Globalization.CultureInfo.InvariantCulture, Globalization.DateTimeStyles.None, dt) Then
-                    ts = dt.ToString("yyyy-MM-dd hh:mm:ss")
+                    ts = dt.ToString("yyyy-MM-dd HH:mm:ss")
                 End If
                 sz = fields(fields.Length - 5)
             Else
@@ -164,7 +171,7 @@ Public Class ToFtpSetting
                 Dim mstr As String = fields(0) & " " & fields(1)
                 Dim dt As DateTime
                 If DateTime.TryParse(mstr, dt) Then
-                    ts = dt.ToString("yyyy-MM-dd hh:mm:ss")
+                    ts = dt.ToString("yyyy-MM-dd HH:mm:ss")
                 End If
             End If
 
@@ -511,7 +518,11 @@ Public Class ToFtpSetting
         Return request
     End Function
     Private Function OnRemoteCertificateValidationCallback(sender As Object, certificate As System.Security.Cryptography.X509Certificates.X509Certificate, chain As System.Security.Cryptography.X509Certificates.X509Chain, sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
-        Return True
+        ' SSLレベル1: このFTPホストへの接続に限り、自己署名証明書（証明書チェーンのエラー）を許可する
+        ' (sender は .NET Framework ではリクエスト、Mono では接続先のホスト名)
+        Dim host As String = If(TypeOf sender Is WebRequest, CType(sender, WebRequest).RequestUri.Host, TryCast(sender, String))
+        Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None OrElse
+            (sslPolicyErrors = System.Net.Security.SslPolicyErrors.RemoteCertificateChainErrors AndAlso String.Equals(host, Me._ServerAddr, StringComparison.OrdinalIgnoreCase))
     End Function
 
 #Region "Properties"

@@ -82,7 +82,8 @@ Public Class ToMailSetting
         If _UseAuth Then
             s.Credentials = New NetworkCredential(_AuthId, _AuthPasswd)
         End If
-        ' SSLあるかい
+        ' SSLあるかい（証明書の確認を緩めるのはこの送信の間だけ）
+        Dim prevCallback As System.Net.Security.RemoteCertificateValidationCallback = System.Net.ServicePointManager.ServerCertificateValidationCallback
         If _EnableSsl = True Then
             s.EnableSsl = True
             If Not _SslLevel = 0 Then
@@ -91,11 +92,19 @@ Public Class ToMailSetting
         End If
 
 
-        s.Send(msg)
-        msg.Dispose()
+        Try
+            s.Send(msg)
+        Finally
+            System.Net.ServicePointManager.ServerCertificateValidationCallback = prevCallback
+            ' 添付ファイルを閉じる（Mono の MailMessage.Dispose は添付ファイルを閉じない）
+            msg.Attachments.Dispose()
+            msg.Dispose()
+            s.Dispose()
+        End Try
     End Sub
     Private Function OnRemoteCertificateValidationCallback(sender As Object, certificate As System.Security.Cryptography.X509Certificates.X509Certificate, chain As System.Security.Cryptography.X509Certificates.X509Chain, sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
-        Return True
+        ' 自己署名証明書（証明書チェーンのエラー）のみ許可する
+        Return sslPolicyErrors = System.Net.Security.SslPolicyErrors.None OrElse sslPolicyErrors = System.Net.Security.SslPolicyErrors.RemoteCertificateChainErrors
     End Function
 
     ''' <summary>

@@ -27,11 +27,12 @@ Public Class ToUserFileSetting
         pinfo.WorkingDirectory = System.IO.Path.GetDirectoryName(fpath)
         pinfo.CreateNoWindow = True
 
-        Dim proc As System.Diagnostics.Process = System.Diagnostics.Process.Start(pinfo)
+        Using proc As System.Diagnostics.Process = System.Diagnostics.Process.Start(pinfo)
 
-        If Me._SyncExecMode Then
-            proc.WaitForExit()
-        End If
+            If Me._SyncExecMode Then
+                proc.WaitForExit()
+            End If
+        End Using
     End Sub
     ''' <summary>
     ''' パラメータをログ出力する.

@@ -47,14 +47,10 @@ End Enum
 
 		req.Headers.Add("Depth", "1")
 
-		Dim res As Net.HttpWebResponse = req.GetResponse()
-
-		Dim stm As Stream = res.GetResponseStream()
-
-		Dim xr As XmlReader = XmlReader.Create(stm)
-
-		Dim doc As New Xml.XPath.XPathDocument(xr)
-		res.Close()
+		Dim doc As Xml.XPath.XPathDocument
+		Using res As Net.HttpWebResponse = req.GetResponse(), stm As Stream = res.GetResponseStream(), xr As XmlReader = XmlReader.Create(stm)
+			doc = New Xml.XPath.XPathDocument(xr)
+		End Using
 
 		Dim nav As XPath.XPathNavigator = doc.CreateNavigator()
 
@@ -238,7 +234,7 @@ End Enum
 
 		Dim req As Net.HttpWebRequest = CreateRequestObject(uri)
 		req.Method = "MOVE"
-		Dim moveSakiUri As String = _UploadUrl & newName
+		Dim moveSakiUri As String = _UploadUrl & newName.Replace("\", "/")
 		' The Destination header is an absolute URL built from the base URL.
 		req.Headers.Add("Destination", moveSakiUri)
 		Using res As Net.HttpWebResponse = req.GetResponse()
@@ -286,7 +282,7 @@ End Enum
 			Return _UploadUrl
 		End Get
 		Set(value As String)
-			value = value.Trim.ToLower
+			value = value.Trim
 
 			If value = "" Then
 				_UploadUrl = value

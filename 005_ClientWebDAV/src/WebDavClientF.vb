@@ -169,11 +169,12 @@ Public Class WebDavClientF
                 ext = "inf" Or _
                 ext = "sys" Or _
                 ext = "vxd" Or _
-                ext = "bat" Then
+                ext = "bat" Or _
+                RouterEnviron.ScriptExts.Contains(ext) Then
                 Exit Sub
             End If
 
-            Dim ltempfile As String = CombineUnder(Path.GetTempPath, Now.ToString("yyyyMMddhhmmss") & "_" & fname)
+            Dim ltempfile As String = CombineUnder(Path.GetTempPath, Now.ToString("yyyyMMddHHmmss") & "_" & fname)
             Dim rtempfile As String = _
                 Me.TxtCurrentDir.Text & fname
 
@@ -219,11 +220,12 @@ Public Class WebDavClientF
                     ext = "inf" Or _
                     ext = "sys" Or _
                     ext = "vxd" Or _
-                    ext = "bat" Then
+                    ext = "bat" Or _
+                    RouterEnviron.ScriptExts.Contains(ext) Then
                     Exit Sub
                 End If
 
-                Dim ltempfile As String = CombineUnder(Path.GetTempPath, Now.ToString("yyyyMMddhhmmss") & "_" & fname)
+                Dim ltempfile As String = CombineUnder(Path.GetTempPath, Now.ToString("yyyyMMddHHmmss") & "_" & fname)
                 Dim rtempfile As String = _
                     Me.TxtCurrentDir.Text & fname
 
@@ -361,10 +363,12 @@ Public Class WebDavClientF
 
             Me._LoadFrm.Start()
 
+            ' 転送スレッドは終了時に_LoadFrmをNothingにするため、ローカルに持って表示する
+            Dim loadFrm As LoadingF = Me._LoadFrm
             Dim t As Thread = New Thread(AddressOf UploadThread)
             t.Start(files)
 
-            Me._LoadFrm.ShowDialog()
+            loadFrm.ShowDialog()
 
             If t.IsAlive Then
                 t.Abort()
@@ -402,7 +406,7 @@ Public Class WebDavClientF
             End If
 
             For Each lfile As String In files
-                Dim dfile As String = Me.TxtCurrentDir.Text & Path.GetFileName(lfile)
+                Dim dfile As String = Me.Invoke(New Func(Of String)(Function() Me.TxtCurrentDir.Text)) & Path.GetFileName(lfile)
 
                 If Not IsNothing(Me._LoadFrm) Then
                     Me._LoadFrm.SetFileName(lfile)
@@ -574,10 +578,12 @@ Public Class WebDavClientF
 
             Me._LoadFrm.Start()
 
+            ' 転送スレッドは終了時に_LoadFrmをNothingにするため、ローカルに持って表示する
+            Dim loadFrm As LoadingF = Me._LoadFrm
             Dim t As Thread = New Thread(AddressOf DownloadThread)
             t.Start(selected)
 
-            Me._LoadFrm.ShowDialog()
+            loadFrm.ShowDialog()
 
             If t.IsAlive Then
                 t.Abort()
@@ -639,7 +645,7 @@ Public Class WebDavClientF
                 Dim ftype As WebDavFileType = item.FileType
 
                 Dim rtempfile As String = _
-                    Me.TxtCurrentDir.Text & Path.GetFileName(tempfile)
+                    Me.Invoke(New Func(Of String)(Function() Me.TxtCurrentDir.Text)) & Path.GetFileName(tempfile)
 
                 If Not IsNothing(Me._LoadFrm) Then
                     Me._LoadFrm.SetFileName(rtempfile)
