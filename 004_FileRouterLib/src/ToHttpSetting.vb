@@ -38,7 +38,7 @@ Public Class ToHttpSetting
         req.KeepAlive = False
         ' 1: 自己署名証明書でも接続を許可する
         If Me._SslLevel = 1 Then
-            req.ServerCertificateValidationCallback = Function(s, c, ch, err) True
+            req.ServerCertificateValidationCallback = Function(s, c, ch, err) err = Net.Security.SslPolicyErrors.None OrElse err = Net.Security.SslPolicyErrors.RemoteCertificateChainErrors
         End If
 
         Using body As New MemoryStream()

@@ -252,7 +252,7 @@ End Enum
 		req.KeepAlive = False
 
 		' The SSL check looks at the configured base URL, not at the request URI. With SslLevel 1
-		' on https, the callback accepts any certificate, self-signed ones included.
+		' on https, the callback also accepts a self-signed certificate (a chain error).
 		If _UploadUrl.ToLower.Trim.StartsWith("https://") AndAlso _SslLevel = 1 Then
 			Dim cb As New Net.Security.RemoteCertificateValidationCallback(AddressOf OnRemoteCertificateValidationCallback)
 			req.ServerCertificateValidationCallback = cb
@@ -265,7 +265,7 @@ End Enum
 	End Function
 
 	Private Function OnRemoteCertificateValidationCallback(sender As Object, certificate As Security.Cryptography.X509Certificates.X509Certificate, chain As Security.Cryptography.X509Certificates.X509Chain, sslPolicyErrors As System.Net.Security.SslPolicyErrors) As Boolean
-		Return True
+		Return sslPolicyErrors = Net.Security.SslPolicyErrors.None OrElse sslPolicyErrors = Net.Security.SslPolicyErrors.RemoteCertificateChainErrors
 	End Function
 
 	Public Property HostEncoding As String
