@@ -106,7 +106,7 @@ Public Class ManagerTests
     Public Sub ShowsSavedRoutesAfterARestart()
         Dim item As ListViewItem = Create(5, Sub(d) d.TxtUserFile.Text = "/bin/true")
         Using again As New RoutingTableToF()
-            CallPrivate(again, "RoutingListForm_Load", Nothing, EventArgs.Empty)
+            CallPrivate(again, "RoutingTableToF_Load", Nothing, EventArgs.Empty)
             Dim found As ListViewItem = again.LvRoutingList.Items(item.Name)
             Assert.Equal({"停止", "USERFILE", "test-5", "memo", item.SubItems(6).Text}, {found.Text, found.SubItems(1).Text, found.SubItems(2).Text, found.SubItems(4).Text, found.SubItems(6).Text})
         End Using
@@ -128,7 +128,7 @@ Public Class ManagerTests
         Try
             Using again As New RoutingTableToF()
                 Using Answer(_Shown)
-                    CallPrivate(again, "RoutingListForm_Load", Nothing, EventArgs.Empty)
+                    CallPrivate(again, "RoutingTableToF_Load", Nothing, EventArgs.Empty)
                 End Using
                 Assert.Equal({"エラー", "自動開始", "エラー"}, files.Select(Function(f) again.LvRoutingList.Items(Path.GetFileNameWithoutExtension(f)).Text).ToArray())
             End Using

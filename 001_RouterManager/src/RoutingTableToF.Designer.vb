@@ -53,7 +53,7 @@ Partial Class RoutingTableToF
         Me.ToolStripSeparator3 = New System.Windows.Forms.ToolStripSeparator
         Me.RoutingDelete = New System.Windows.Forms.ToolStripMenuItem
         Me.ToolStripSeparator4 = New System.Windows.Forms.ToolStripSeparator
-        Me.LogMemu = New System.Windows.Forms.ToolStripMenuItem
+        Me.LogMenu = New System.Windows.Forms.ToolStripMenuItem
         Me.LogShow = New System.Windows.Forms.ToolStripMenuItem
         Me.LogClear = New System.Windows.Forms.ToolStripMenuItem
         Me.Panel1 = New System.Windows.Forms.Panel
@@ -203,7 +203,7 @@ Partial Class RoutingTableToF
         '
         'ContextMenuStrip_RoutingList
         '
-        Me.ContextMenuStrip_RoutingList.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RoutingStart, Me.RoutingStop, Me.ToolStripSeparator2, Me.RoutingSetting, Me.ExecClient, Me.ToolStripSeparator3, Me.RoutingDelete, Me.ToolStripSeparator4, Me.LogMemu})
+        Me.ContextMenuStrip_RoutingList.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RoutingStart, Me.RoutingStop, Me.ToolStripSeparator2, Me.RoutingSetting, Me.ExecClient, Me.ToolStripSeparator3, Me.RoutingDelete, Me.ToolStripSeparator4, Me.LogMenu})
         Me.ContextMenuStrip_RoutingList.Name = "ContextMenuStrip_RoutingList"
         Me.ContextMenuStrip_RoutingList.Size = New System.Drawing.Size(174, 154)
         '
@@ -257,13 +257,13 @@ Partial Class RoutingTableToF
         Me.ToolStripSeparator4.Name = "ToolStripSeparator4"
         Me.ToolStripSeparator4.Size = New System.Drawing.Size(170, 6)
         '
-        'LogMemu
+        'LogMenu
         '
-        Me.LogMemu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LogShow, Me.LogClear})
-        Me.LogMemu.Image = CType(resources.GetObject("LogMemu.Image"), System.Drawing.Image)
-        Me.LogMemu.Name = "LogMemu"
-        Me.LogMemu.Size = New System.Drawing.Size(173, 22)
-        Me.LogMemu.Text = "ログ"
+        Me.LogMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.LogShow, Me.LogClear})
+        Me.LogMenu.Image = CType(resources.GetObject("LogMenu.Image"), System.Drawing.Image)
+        Me.LogMenu.Name = "LogMenu"
+        Me.LogMenu.Size = New System.Drawing.Size(173, 22)
+        Me.LogMenu.Text = "ログ"
         '
         'LogShow
         '
@@ -343,7 +343,7 @@ Partial Class RoutingTableToF
     Friend WithEvents RoutingDelete As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ColStatus As System.Windows.Forms.ColumnHeader
     Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents LogMemu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents LogMenu As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LogShow As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents LogClear As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusImageList As System.Windows.Forms.ImageList

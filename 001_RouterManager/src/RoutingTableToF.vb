@@ -26,7 +26,7 @@ Public Class RoutingTableToF
     End Sub
 
     'ロードイベント
-    Private Sub RoutingListForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub RoutingTableToF_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             'ログ初期化
             RouterLog.Open("manager")
@@ -38,17 +38,17 @@ Public Class RoutingTableToF
 
             '自動開始
             For Each item As ListViewItem In Me.LvRoutingList.Items
-                Dim Setteing As ToCommonSetting
-                Setteing = CType(item.Tag, ToCommonSetting)
+                Dim Setting As ToCommonSetting
+                Setting = CType(item.Tag, ToCommonSetting)
 
                 ' Auto-started routes show "自動開始" rather than "開始", which sets them apart from
                 ' manual starts.
-                If Setteing.AutoStart = True Then
+                If Setting.AutoStart = True Then
                     Dim fpath As String
                     fpath = item.SubItems(5).Text
                     ' A route that fails to start is marked as an error, and the other routes still start.
                     Try
-                        StartRouter(item.Name, fpath, Setteing.RouterPriority)
+                        StartRouter(item.Name, fpath, Setting.RouterPriority)
                         item.Text = "自動開始"
                         item.ImageIndex = 0
                     Catch ex As Exception
@@ -106,7 +106,7 @@ Public Class RoutingTableToF
 #Region "トレイメニュー操作"
 
     '終了確認処理
-    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppExit.Click
+    Private Sub AppExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AppExit.Click
         If Me._ActiveRouters.Count > 0 Then
             Dim result As DialogResult
             result = MessageBox.Show("動作中のルーターが存在します。終了してもよろしいですか？", "ファイルルーター終了確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Question)

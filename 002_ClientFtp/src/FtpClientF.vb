@@ -9,11 +9,11 @@ Public Class FtpClientF
 
     Private Sub FtpClientF_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Try
-            Dim arvs As String() = System.Environment.GetCommandLineArgs()
-            If arvs.Length < 2 Then
+            Dim args As String() = System.Environment.GetCommandLineArgs()
+            If args.Length < 2 Then
                 Return
             End If
-            Dim obj = ToBaseSetting.LoadFromBinaryFile(arvs(1))
+            Dim obj = ToBaseSetting.LoadFromBinaryFile(args(1))
 
             _FtpObj = obj
             Me.Text = _FtpObj.Name & " [" & _FtpObj.ServerAddr & ":" & _FtpObj.PortNum.ToString() & " ]"
@@ -298,9 +298,9 @@ Public Class FtpClientF
             If FileList.Count = 0 Then
                 Return
             End If
-            Dim PerRaito As Integer = 100 / FileList.Count
-            If PerRaito < 1 Then
-                PerRaito = 1
+            Dim PerRatio As Integer = 100 / FileList.Count
+            If PerRatio < 1 Then
+                PerRatio = 1
             End If
 
             'カレントディレクトリはフォームのスレッドで読む
@@ -328,7 +328,7 @@ Public Class FtpClientF
                 End If
 
                 If Not IsNothing(_LoadFrm) Then
-                    _LoadFrm.AddProgress(PerRaito)
+                    _LoadFrm.AddProgress(PerRatio)
                 End If
             Next
         Catch ex As Exception
@@ -481,9 +481,9 @@ Public Class FtpClientF
         Try
             Dim FileList As List(Of DownloadFile) = param
             Dim Dest As String = Path.GetTempPath()
-            Dim PerRaito As Integer = 100 / FileList.Count
-            If PerRaito < 1 Then
-                PerRaito = 1
+            Dim PerRatio As Integer = 100 / FileList.Count
+            If PerRatio < 1 Then
+                PerRatio = 1
             End If
             'カレントディレクトリはフォームのスレッドで読む
             Dim CurDir As String = Me.Invoke(New Func(Of String)(Function() TxtCurrentDir.Text))
@@ -510,7 +510,7 @@ Public Class FtpClientF
                 End If
 
                 If Not IsNothing(_LoadFrm) Then
-                    _LoadFrm.AddProgress(PerRaito)
+                    _LoadFrm.AddProgress(PerRatio)
                 End If
             Next
         Catch ex As Exception

@@ -5,7 +5,7 @@ Imports System.Net
 Public Class ToHttpSetting
     Inherits ToCommonSetting
 
-#Region "Constractor"
+#Region "Constructor"
 
     ' コンストラクタ
     Public Sub New()

@@ -5,7 +5,7 @@ Public Class ToUserFileSetting
     Inherits ToCommonSetting
 
 
-#Region "Constractor"
+#Region "Constructor"
 
     ''コンストラクタ
     Public Sub New()

@@ -315,10 +315,10 @@ Public Class WebDavClientF
             Dim enc = Encoding.GetEncoding(_DavObj.HostEncoding)
             Dim rname As String = HttpUtility.UrlEncode(e.Label, enc)
 
-            Dim rnamefrom As String = Me.TxtCurrentDir.Text & rname
-            Dim nameto As String = Me.TxtCurrentDir.Text & _RenameFileName
+            Dim rnameto As String = Me.TxtCurrentDir.Text & rname
+            Dim namefrom As String = Me.TxtCurrentDir.Text & _RenameFileName
 
-            _DavObj.RenameFile(nameto, rnamefrom)
+            _DavObj.RenameFile(namefrom, rnameto)
         Catch ex As Exception
             e.CancelEdit = True
             MessageBox.Show(ex.Message, "WebDAVクライアント", _
