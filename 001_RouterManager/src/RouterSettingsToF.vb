@@ -53,9 +53,8 @@ Partial Public Class RouterSettingsToF
         TxtMemo.Text = param.Memo
         ChkAutoStart.Checked = param.AutoStart
 
-        ' SettingFile is declared on ToBaseSetting, so param must derive from it. Keeping the path
-        ' makes save overwrite the same file instead of creating a second one.
-        _SettingFile = DirectCast(param, ToBaseSetting).SettingFile
+        ' Keeping the path makes save overwrite the same file instead of creating a second one.
+        _SettingFile = param.SettingFile
         TxtWatchDir.Text = param.WatchDir
         ChkEnableWatchSubDir.Checked = param.IsWatchSubDir
 
@@ -361,9 +360,9 @@ Partial Public Class RouterSettingsToF
         ' folder. Two routes never share a file, even if they have the same name.
         If _SettingFile = String.Empty Then
             Dim _path As String = RouterEnviron.GetConfRouteToDirPath()
-            DirectCast(Setting, ToBaseSetting).SettingFile = System.IO.Path.Combine(_path, System.Guid.NewGuid().ToString() & ".trs")
+            Setting.SettingFile = System.IO.Path.Combine(_path, System.Guid.NewGuid().ToString() & ".trs")
         Else
-            DirectCast(Setting, ToBaseSetting).SettingFile = _SettingFile
+            Setting.SettingFile = _SettingFile
         End If
 
         Setting.WatchDir = TxtWatchDir.Text
@@ -437,7 +436,7 @@ Partial Public Class RouterSettingsToF
 
         ' The file is written before DialogResult is set. If the write throws, the dialog does not
         ' report OK.
-        DirectCast(Setting, ToBaseSetting).SaveToBinaryFile()
+        Setting.SaveToBinaryFile()
 
         ' The caller gets the saved object from Tag when DialogResult is OK. The cancel handler
         ' never sets Tag.

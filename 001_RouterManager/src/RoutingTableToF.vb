@@ -252,37 +252,37 @@ Public Class RoutingTableToF
                 Case RoutingProtoType.FileSystem.ToString()
                     Dim Setting As ToFsSetting
                     Setting = CType(item.Tag, ToFsSetting)
-                    RouterSettings = New RouterSettingsToF(RoutingProtoType.FileSystem, CType(Setting, ToCommonSetting))
+                    RouterSettings = New RouterSettingsToF(RoutingProtoType.FileSystem, Setting)
                     result = RouterSettings.ShowDialog()
                     rts = CType(RouterSettings.Tag, ToCommonSetting)
                 Case RoutingProtoType.FTP.ToString()
                     Dim Setting As ToFtpSetting
                     Setting = CType(item.Tag, ToFtpSetting)
-                    RouterSettings = New RouterSettingsToF(RoutingProtoType.FTP, CType(Setting, ToCommonSetting))
+                    RouterSettings = New RouterSettingsToF(RoutingProtoType.FTP, Setting)
                     result = RouterSettings.ShowDialog()
                     rts = CType(RouterSettings.Tag, ToCommonSetting)
                 Case RoutingProtoType.WebDAV.ToString()
                     Dim Setting As ToWebDavSetting
                     Setting = CType(item.Tag, ToWebDavSetting)
-                    RouterSettings = New RouterSettingsToF(RoutingProtoType.WebDAV, CType(Setting, ToCommonSetting))
+                    RouterSettings = New RouterSettingsToF(RoutingProtoType.WebDAV, Setting)
                     result = RouterSettings.ShowDialog()
                     rts = CType(RouterSettings.Tag, ToCommonSetting)
                 Case RoutingProtoType.MAIL.ToString()
                     Dim Setting As ToMailSetting
                     Setting = CType(item.Tag, ToMailSetting)
-                    RouterSettings = New RouterSettingsToF(RoutingProtoType.MAIL, CType(Setting, ToCommonSetting))
+                    RouterSettings = New RouterSettingsToF(RoutingProtoType.MAIL, Setting)
                     result = RouterSettings.ShowDialog()
                     rts = CType(RouterSettings.Tag, ToCommonSetting)
-                Case RoutingProtoType.HTTP.ToString().ToUpper()
+                Case RoutingProtoType.HTTP.ToString()
                     Dim Setting As ToHttpSetting
                     Setting = CType(item.Tag, ToHttpSetting)
-                    RouterSettings = New RouterSettingsToF(RoutingProtoType.HTTP, CType(Setting, ToCommonSetting))
+                    RouterSettings = New RouterSettingsToF(RoutingProtoType.HTTP, Setting)
                     result = RouterSettings.ShowDialog()
                     rts = CType(RouterSettings.Tag, ToCommonSetting)
-                Case RoutingProtoType.USERFILE.ToString().ToUpper()
+                Case RoutingProtoType.USERFILE.ToString()
                     Dim Setting As ToUserFileSetting
                     Setting = CType(item.Tag, ToUserFileSetting)
-                    RouterSettings = New RouterSettingsToF(RoutingProtoType.USERFILE, CType(Setting, ToCommonSetting))
+                    RouterSettings = New RouterSettingsToF(RoutingProtoType.USERFILE, Setting)
                     result = RouterSettings.ShowDialog()
                     rts = CType(RouterSettings.Tag, ToCommonSetting)
                 Case Else
@@ -442,12 +442,9 @@ Public Class RoutingTableToF
         ' A key that is already running is ignored, so a restart must call StopRouter first.
         If Me._ActiveRouters.ContainsKey(key) = True Then Exit Sub
 
-        Dim strApp As String
-        strApp = RouterEnviron.GetWatchRouterPath()
-
         Dim psi As New System.Diagnostics.ProcessStartInfo()
 
-        psi.FileName = strApp
+        psi.FileName = RouterEnviron.GetWatchRouterPath()
         ' Quoted so that a settings path containing spaces stays one argument.
         psi.Arguments = """" + fPath + """"
         psi.UseShellExecute = False
@@ -461,7 +458,7 @@ Public Class RoutingTableToF
 
         ' Without EnableRaisingEvents the Exited handler never fires.
         p.EnableRaisingEvents = True
-        p.SynchronizingObject = CType(Me, System.ComponentModel.ISynchronizeInvoke)
+        p.SynchronizingObject = Me
         AddHandler p.Exited, AddressOf Router_Exited
 
         ' The priority class is set only after the process has started; until then it runs at its
@@ -530,7 +527,7 @@ Public Class RoutingTableToF
                     End If
                     ' The /e switch opens Explorer with the folder tree pane.
                     System.Diagnostics.Process.Start("EXPLORER.EXE", "/e, """ + Setting.TargetDir + """")
-                Case RoutingProtoType.HTTP.ToString().ToUpper()
+                Case RoutingProtoType.HTTP.ToString()
                     'HTTPだけはルータープロセスが常駐しない
                     Dim Setting As ToHttpSetting
                     Setting = CType(item.Tag, ToHttpSetting)
@@ -542,17 +539,11 @@ Public Class RoutingTableToF
 
                     RouterEnviron.OpenDocument(destUrl)
                 Case RoutingProtoType.FTP.ToString()
-                    Dim epath As String
-                    epath = RouterEnviron.GetFtpClientPath()
-                    Me.StartClient(epath, setfPath)
+                    Me.StartClient(RouterEnviron.GetFtpClientPath(), setfPath)
                 Case RoutingProtoType.WebDAV.ToString()
-                    Dim epath As String
-                    epath = RouterEnviron.GetWebDavClientPath()
-                    Me.StartClient(epath, setfPath)
+                    Me.StartClient(RouterEnviron.GetWebDavClientPath(), setfPath)
                 Case RoutingProtoType.MAIL.ToString()
-                    Dim epath As String
-                    epath = RouterEnviron.GetMailClientPath()
-                    Me.StartClient(epath, setfPath)
+                    Me.StartClient(RouterEnviron.GetMailClientPath(), setfPath)
             End Select
         Catch ex As Exception
             RouterLog.WriteException(ex)
@@ -571,8 +562,7 @@ Public Class RoutingTableToF
         psi.WorkingDirectory = RouterEnviron.GetAppDir()
         psi.CreateNoWindow = True
 
-        Dim p As Process
-        p = System.Diagnostics.Process.Start(psi)
+        System.Diagnostics.Process.Start(psi)
     End Sub
 
     'ルーティングログ参照

@@ -13,9 +13,7 @@ Public Class FtpClientF
             If args.Length < 2 Then
                 Return
             End If
-            Dim obj = ToBaseSetting.LoadFromBinaryFile(args(1))
-
-            _FtpObj = obj
+            _FtpObj = ToBaseSetting.LoadFromBinaryFile(args(1))
             Me.Text = _FtpObj.Name & " [" & _FtpObj.ServerAddr & ":" & _FtpObj.PortNum.ToString() & " ]"
         Catch ex As Exception
             MessageBox.Show(ex.Message, "FTPクライアント", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -381,8 +379,7 @@ Public Class FtpClientF
                 Return
             End If
             Dim obj As DataObject = New DataObject(DataFormats.FileDrop, GetDownloadFiles())
-            Dim effect As DragDropEffects = DragDropEffects.Move
-            LvFileList.DoDragDrop(obj, effect)
+            LvFileList.DoDragDrop(obj, DragDropEffects.Move)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "FTPクライアント", MessageBoxButtons.OK, MessageBoxIcon.Error)

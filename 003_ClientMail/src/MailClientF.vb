@@ -12,8 +12,7 @@ Public Class MailClientF
                 Exit Sub
             End If
 
-            Dim obj As Object = ToBaseSetting.LoadFromBinaryFile(commands(1))
-            _MailObj = CType(obj, ToMailSetting)
+            _MailObj = CType(ToBaseSetting.LoadFromBinaryFile(commands(1)), ToMailSetting)
             Me.Text = _MailObj.Name
             Me.TxtTo.Text = _MailObj.ToAddr
             Me.TxtCc.Text = _MailObj.CcAddr

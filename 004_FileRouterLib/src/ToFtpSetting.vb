@@ -508,8 +508,7 @@ Public Class ToFtpSetting
         End If
 
         'キャッシュ不使用
-        Dim rcp As New System.Net.Cache.RequestCachePolicy(System.Net.Cache.RequestCacheLevel.NoCacheNoStore)
-        request.CachePolicy = rcp
+        request.CachePolicy = New System.Net.Cache.RequestCachePolicy(System.Net.Cache.RequestCacheLevel.NoCacheNoStore)
         request.UsePassive = Me._IsPassive
 
         'バイナリモード設定

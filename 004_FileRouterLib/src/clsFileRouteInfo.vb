@@ -62,8 +62,7 @@ End Enum
 
 		Dim li As New List(Of PropInfo)
 
-		For j = 0 To iter.Count - 1
-			Dim resp As XPath.XPathNavigator = iter.Cast(Of Object)()(j)
+		For Each resp As XPath.XPathNavigator In iter
 
 			' Each response must carry href, propstat, prop, getlastmodified and resourcetype, or
 			' the (0) index throws. Only the first propstat is read.
@@ -254,12 +253,10 @@ End Enum
 		' The SSL check looks at the configured base URL, not at the request URI. With SslLevel 1
 		' on https, the callback also accepts a self-signed certificate (a chain error).
 		If _UploadUrl.ToLower.Trim.StartsWith("https://") AndAlso _SslLevel = 1 Then
-			Dim cb As New Net.Security.RemoteCertificateValidationCallback(AddressOf OnRemoteCertificateValidationCallback)
-			req.ServerCertificateValidationCallback = cb
+			req.ServerCertificateValidationCallback = AddressOf OnRemoteCertificateValidationCallback
 		End If
 
-		Dim cp As New Net.Cache.RequestCachePolicy(Net.Cache.RequestCacheLevel.NoCacheNoStore)
-		req.CachePolicy = cp
+		req.CachePolicy = New Net.Cache.RequestCachePolicy(Net.Cache.RequestCacheLevel.NoCacheNoStore)
 
 		Return req
 	End Function

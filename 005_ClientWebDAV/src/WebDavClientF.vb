@@ -40,10 +40,9 @@ Public Class WebDavClientF
                 Exit Sub
             End If
 
-            Dim obj As Object = ToBaseSetting.LoadFromBinaryFile(cmds(1))
-            _DavObj = CType(obj, ToWebDavSetting)
+            _DavObj = CType(ToBaseSetting.LoadFromBinaryFile(cmds(1)), ToWebDavSetting)
 
-            Me.Text = CType(_DavObj, ToCommonSetting).Name & _
+            Me.Text = _DavObj.Name & _
                 " [" & _DavObj.UploadUrl & " ]"
 
             Me.TxtCurrentDir.Text = _DavObj.UploadUrl
@@ -83,7 +82,7 @@ Public Class WebDavClientF
             li.SubItems.Add(info.Size)
             li.SubItems.Add(info.LastModify)
 
-            li.ImageIndex = CType(info.FileType, Integer)
+            li.ImageIndex = info.FileType
 
             If info.FileType = WebDavFileType.Collection Then
                 info.FileName = info.FileName.Substring(0, info.FileName.Length - 1)
@@ -493,10 +492,7 @@ Public Class WebDavClientF
 
             Dim dataobj As New DataObject(DataFormats.FileDrop, GetDownloadFiles)
 
-            Dim effect As DragDropEffects = _
-                DragDropEffects.Move
-
-            Me.LvFileList.DoDragDrop(dataobj, effect)
+            Me.LvFileList.DoDragDrop(dataobj, DragDropEffects.Move)
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "WebDAVクライアント", _
