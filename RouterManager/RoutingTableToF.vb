@@ -409,7 +409,7 @@ Public Class RoutingTableToF
 
             rkey = String.Empty
             For Each dic As KeyValuePair(Of String, Process) In Me._ActiveRouters
-                If dic.Value.Id = p.Id Then
+                If dic.Value Is p Then
                     ' StopRouter removes this entry from the dictionary being enumerated, so the
                     ' loop must end right after with Exit For.
                     StopRouter(dic.Key)

@@ -197,6 +197,23 @@ Public Class ManagerTests
     End Sub
 
     <Fact>
+    Public Sub StopsOneRouterWhileAnotherRunsWithoutAnError()
+        Dim items As ListViewItem() = {Create(0, Sub(d) d.TxtTargetDir.Text = NewDir("one")), Create(4, Sub(d) d.TxtUploadUrl.Text = "http://127.0.0.1:8082/")}
+        For Each item As ListViewItem In items
+            SelectItem(item)
+            CallPrivate(_Table, "RoutingStart_Click", Nothing, EventArgs.Empty)
+        Next
+        SelectItem(items(0))
+        _Shown.Clear()
+        Using Answer(_Shown)
+            CallPrivate(_Table, "RoutingStop_Click", Nothing, EventArgs.Empty)
+            WaitFor(Function() _Shown.Count > 0)
+        End Using
+        Assert.Empty(_Shown)
+        Assert.Equal({"停止", "開始"}, {items(0).Text, items(1).Text})
+    End Sub
+
+    <Fact>
     Public Sub ShowsAnErrorWhenTheRouterStopsOnAFailedTransfer()
         Dim watch As String = NewDir("mwatch")
         Dim item As ListViewItem = Create(1, Sub(d)
