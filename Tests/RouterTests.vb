@@ -268,7 +268,7 @@ Public Class RouterTests
                 Threading.Thread.Sleep(3000)
                 NewFile("fail-" & stopOnError.ToString() & ".txt")
                 Assert.Equal(stopOnError, p.WaitForExit(15000))
-                If stopOnError Then Assert.Equal(1, p.ExitCode) Else p.Kill()
+                If stopOnError Then Assert.NotEqual(0, p.ExitCode) Else p.Kill()
             End Using
         Next
         Assert.Contains("Exception", File.ReadAllText(Path.Combine(RouterEnviron.GetLogsDir(), "test-stop.log")))

@@ -36,7 +36,8 @@ Public Class Router
         Dim oldPath As String = If(TypeOf e Is RenamedEventArgs, CType(e, RenamedEventArgs).OldFullPath, Nothing)
         If Not Me.Route(e.ChangeType, e.FullPath, oldPath) AndAlso _Setting.OnErrorStop Then
             RouterLog.Write(RouterLogLevel.Error, _Setting.Name & " のルーターを転送エラーで停止します。")
-            Environment.Exit(1)
+            ' Mono's Environment.Exit can hang while it suspends the other threads, so the process kills itself.
+            Process.GetCurrentProcess().Kill()
         End If
     End Sub
 
